@@ -97,7 +97,6 @@ Partial Class frmWW
         Me.lstTTL.MultiSelect = False
         Me.lstTTL.Name = "lstTTL"
         Me.lstTTL.Size = New System.Drawing.Size(301, 381)
-        Me.lstTTL.Sorting = System.Windows.Forms.SortOrder.Ascending
         Me.lstTTL.TabIndex = 4
         Me.lstTTL.UseCompatibleStateImageBehavior = False
         Me.lstTTL.View = System.Windows.Forms.View.Details
