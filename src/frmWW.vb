@@ -783,6 +783,9 @@ Public Class frmWW
                     .SubItems(12).Text = "0" '優先順位
                     .SubItems(9).Text = "0" '音量
                     .SubItems(10).Text = "0" 'パン
+                    .SubItems(3).Text = "No Label Data"
+                    .SubItems(16).Text = CStr(LenB(.SubItems(3).Text))
+                    .SubItems(18).Text = "0" ' パス長さ
                 End If
 
             End With
