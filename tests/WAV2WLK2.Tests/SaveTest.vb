@@ -41,4 +41,29 @@ Public Class SaveTest
             Assert.Equal(バンク(3, 期待), 保存(f, "o3.wlk"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub フラグのビット数とチャンネル数とループと排他を読み書きする()
+        Dim 音s As 音() = New Byte() {&H0, &H40, &H80, &HC0, &H21, &H61, &HA0, &HE1}.Select(Function(b) New 音 With {.フラグ = b, .周波数 = 8000, .データ = {b}}).ToArray()
+        Dim p As String = 書く("flag.wlk", バンク(1, 音s))
+        Using f As frmWW = 開く()
+            ドロップ(一覧(f), p)
+            Assert.Equal({"8M-C", "8S-C", "16M-C", "16S-C", "8ML-", "8SL-", "16MLC", "16SL-"}, 一覧(f).Items.Cast(Of ListViewItem)().Select(Function(r) r.SubItems(2).Text))
+            Assert.Equal("16,2,True,True", String.Join(",", {5, 6, 7, 8}.Select(Function(c) 列(f, 7, c))))
+            Assert.Equal(File.ReadAllBytes(p), 保存(f, "flag2.wlk"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub 開いたバンクの音をWAVとして書き出す()
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        Using f As frmWW = 開く()
+            ドロップ(一覧(f), 書く("ex.wlk", バンク(3, OpenTest.s1, OpenTest.s2)))
+            Assert.Equal("Browse For Folder", 応答して押す(f, "btnWAV保存", Sub(d) 押す(d, "OK")))
+        End Using
+        Assert.Equal(WAV(16, 2, 22050, OpenTest.s1.データ), File.ReadAllBytes(Path.Combine(dir, "ex0000.wav")))
+        Assert.Equal(WAV(8, 1, 11025, OpenTest.s2.データ), File.ReadAllBytes(Path.Combine(dir, "ex0001.wav")))
+        File.Delete(Path.Combine(dir, "ex0000.wav"))
+        File.Delete(Path.Combine(dir, "ex0001.wav"))
+    End Sub
 End Class
