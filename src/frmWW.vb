@@ -90,7 +90,7 @@ Public Class frmWW
 
         If chkソート.Checked Then
             ' リストをソートする。
-            リストソート(3, Windows.Forms.SortOrder.Ascending)
+            リストソート(enm項目.ファイル名, Windows.Forms.SortOrder.Ascending)
         End If
 
         If lstTTL.Items.Count = 0 Then Exit Sub
@@ -111,12 +111,12 @@ Public Class frmWW
         ' Setting these controls fires their change events, which write the same values back into
         ' this row.
         With lstTTL.Items(intSEL)
-            Me.chk排他.Checked = CType(.SubItems(7).Text, Boolean)
-            Me.chkループ.Checked = CType(.SubItems(8).Text, Boolean)
-            Me.txt音量.Text = .SubItems(9).Text
-            Me.txtパン.Text = .SubItems(10).Text
-            Me.txt周波数.Text = .SubItems(11).Text
-            Me.txt優先度.Text = .SubItems(12).Text
+            Me.chk排他.Checked = CType(.SubItems(enm項目.排他再生).Text, Boolean)
+            Me.chkループ.Checked = CType(.SubItems(enm項目.ループ再生).Text, Boolean)
+            Me.txt音量.Text = .SubItems(enm項目.音量).Text
+            Me.txtパン.Text = .SubItems(enm項目.パン).Text
+            Me.txt周波数.Text = .SubItems(enm項目.周波数).Text
+            Me.txt優先度.Text = .SubItems(enm項目.優先度).Text
         End With
 
 
@@ -132,7 +132,7 @@ Public Class frmWW
         Dim objLST As New ListViewItem
 
         ' 列追加
-        For intLOP As Integer = 1 To 20 Step 1
+        For intLOP As Integer = 1 To enm項目.WLK Step 1
             objLST.SubItems.Add("")
         Next
 
@@ -147,39 +147,39 @@ Public Class frmWW
 
 
             ' 番号
-            .SubItems(1).Text = intROW
+            .SubItems(enm項目.番号).Text = intROW
             ' ファイル名
-            .SubItems(3).Text = Path.GetFileName(strFLE)
+            .SubItems(enm項目.ファイル名).Text = Path.GetFileName(strFLE)
             ' ファイル名の大きさ
-            .SubItems(16).Text = LenB(.SubItems(3).Text)
+            .SubItems(enm項目.ファイル名長さ).Text = LenB(.SubItems(enm項目.ファイル名).Text)
             ' パス
-            .SubItems(4).Text = strFLE
+            .SubItems(enm項目.パス).Text = strFLE
             ' パスの大きさ
-            .SubItems(18).Text = LenB(.SubItems(4).Text)
+            .SubItems(enm項目.パス長さ).Text = LenB(.SubItems(enm項目.パス).Text)
             ' ビット
-            .SubItems(5).Text = bytWRK(34)
+            .SubItems(enm項目.ビット).Text = bytWRK(34)
             ' チャンネル数
-            .SubItems(6).Text = bytWRK(22)
+            .SubItems(enm項目.チャンネル数).Text = bytWRK(22)
 
             ' 排他再生
-            .SubItems(7).Text = "False"
+            .SubItems(enm項目.排他再生).Text = "False"
             ' ループ再生
-            .SubItems(8).Text = "False"
+            .SubItems(enm項目.ループ再生).Text = "False"
             ' 音量
-            .SubItems(9).Text = "0"
+            .SubItems(enm項目.音量).Text = "0"
             ' パン
-            .SubItems(10).Text = "0"
+            .SubItems(enm項目.パン).Text = "0"
             ' 周波数 or サンプリングレート
-            .SubItems(11).Text = BitConverter.ToUInt32(bytWRK, 24)
+            .SubItems(enm項目.周波数).Text = BitConverter.ToUInt32(bytWRK, 24)
             ' 優先順位
-            .SubItems(12).Text = "0"
+            .SubItems(enm項目.優先度).Text = "0"
 
             ' WAVE位置
-            .SubItems(13).Text = "0"
+            .SubItems(enm項目.WAVE位置).Text = "0"
             ' WAVEサイズ
-            .SubItems(14).Text = BitConverter.ToUInt32(bytWRK, 40)
-            ' WAVE新位置
-            .SubItems(20).Text = "False"
+            .SubItems(enm項目.WAVEサイズ).Text = BitConverter.ToUInt32(bytWRK, 40)
+            ' WLK
+            .SubItems(enm項目.WLK).Text = "False"
 
         End With
 
@@ -234,7 +234,7 @@ Public Class frmWW
         For intROW As Integer = 0 To lstTTL.Items.Count - 1 Step 1
 
             ' Numbers in column 1 are reassigned to follow the new order.
-            lstTTL.Items(intROW).SubItems(1).Text = CStr(intROW)
+            lstTTL.Items(intROW).SubItems(enm項目.番号).Text = CStr(intROW)
 
             For intCOL As Integer = 2 To lstTTL.Columns.Count - 1 Step 1
                 lstTTL.Items(intROW).SubItems(intCOL).Text = strWRK(intROW)(intCOL)
@@ -254,9 +254,9 @@ Public Class frmWW
 
         With lstTTL.Items(intROW)
 
-            strWRK = .SubItems(5).Text
+            strWRK = .SubItems(enm項目.ビット).Text
 
-            If .SubItems(6).Text = "1" Then
+            If .SubItems(enm項目.チャンネル数).Text = "1" Then
                 strWRK &= "M"
             Else
                 strWRK &= "S"
@@ -264,19 +264,19 @@ Public Class frmWW
 
             ' The status string is bits, then M or S, then L or -, then - when exclusive and C
             ' when not. For example, 16-bit stereo, looping and not exclusive gives "16SLC".
-            If CType(.SubItems(8).Text, Boolean) Then
+            If CType(.SubItems(enm項目.ループ再生).Text, Boolean) Then
                 strWRK &= "L"
             Else
                 strWRK &= "-"
             End If
 
-            If CType(.SubItems(7).Text, Boolean) Then
+            If CType(.SubItems(enm項目.排他再生).Text, Boolean) Then
                 strWRK &= "-"
             Else
                 strWRK &= "C"
             End If
 
-            .SubItems(2).Text = strWRK
+            .SubItems(enm項目.状態).Text = strWRK
 
         End With
 
@@ -311,11 +311,11 @@ Public Class frmWW
             With lstTTL.Items(intLOP)
                 'ターゲットを取出す
 
-                If CType(.SubItems(20).Text, Boolean) = True Then 'WAVE新位置がTrueならオリジナルから取得
+                If CType(.SubItems(enm項目.WLK).Text, Boolean) = True Then 'WLKがTrueならオリジナルから取得
 
                     ' The buffer holds a 44-byte PCM header plus the data. ReDim takes the upper
                     ' bound, hence size + 43.
-                    ReDim bytDAT(Val(.SubItems(14).Text) + 43)
+                    ReDim bytDAT(Val(.SubItems(enm項目.WAVEサイズ).Text) + 43)
 
                     'ヘッダーを結合
                     bytDAT(0) = Asc("R")
@@ -346,9 +346,9 @@ Public Class frmWW
 
                     bytDAT(20) = 1
 
-                    bytDAT(22) = CType(.SubItems(6).Text, Byte)
+                    bytDAT(22) = CType(.SubItems(enm項目.チャンネル数).Text, Byte)
 
-                    uintBIT = CType(Val(.SubItems(11).Text), UInteger)
+                    uintBIT = CType(Val(.SubItems(enm項目.周波数).Text), UInteger)
 
                     bytWRK = BitConverter.GetBytes(uintBIT)
                     bytDAT(24) = bytWRK(0)
@@ -356,9 +356,9 @@ Public Class frmWW
                     bytDAT(26) = bytWRK(2)
                     bytDAT(27) = bytWRK(3)
 
-                    intBIT = CType(Val(.SubItems(6).Text), Integer)
+                    intBIT = CType(Val(.SubItems(enm項目.チャンネル数).Text), Integer)
 
-                    If Val(.SubItems(5).Text) = 16 Then
+                    If Val(.SubItems(enm項目.ビット).Text) = 16 Then
                         intBIT *= 2
                     End If
 
@@ -373,7 +373,7 @@ Public Class frmWW
 
                     bytDAT(32) = CType(intBIT, Byte)
 
-                    bytDAT(34) = CType(Val(.SubItems(5).Text), Byte)
+                    bytDAT(34) = CType(Val(.SubItems(enm項目.ビット).Text), Byte)
 
                     '音声部分
                     bytDAT(36) = Asc("d")
@@ -381,7 +381,7 @@ Public Class frmWW
                     bytDAT(38) = Asc("t")
                     bytDAT(39) = Asc("a")
 
-                    bytWRK = BitConverter.GetBytes(CType(.SubItems(14).Text, UInteger))
+                    bytWRK = BitConverter.GetBytes(CType(.SubItems(enm項目.WAVEサイズ).Text, UInteger))
                     bytDAT(40) = bytWRK(0)
                     bytDAT(41) = bytWRK(1)
                     bytDAT(42) = bytWRK(2)
@@ -390,7 +390,7 @@ Public Class frmWW
                     ' スタート位置
                     ' WAVEサイズ
 
-                    Buffer.BlockCopy(bytOLD, CType(Val(.SubItems(13).Text), Integer), bytDAT, 44, CType(Val(.SubItems(14).Text), Integer))
+                    Buffer.BlockCopy(bytOLD, CType(Val(.SubItems(enm項目.WAVE位置).Text), Integer), bytDAT, 44, CType(Val(.SubItems(enm項目.WAVEサイズ).Text), Integer))
 
                     ' Files are named after the bank plus a four-digit row index, so row 3 of
                     ' se.wlk gives se0003.wav.
@@ -450,8 +450,8 @@ Public Class frmWW
                 ' Sound data is packed back to back in list order, and column 19 holds each row's
                 ' offset in the new file. With sizes 1000 and 500 after a 114-byte table, the
                 ' offsets are 114 and 1114, and name data begins at 1614.
-                .SubItems(19).Text = CStr(uintSIZ)
-                uintSIZ += Val(.SubItems(14).Text)
+                .SubItems(enm項目.WAVE新位置).Text = CStr(uintSIZ)
+                uintSIZ += Val(.SubItems(enm項目.WAVEサイズ).Text)
 
             End With
         Next
@@ -464,8 +464,8 @@ Public Class frmWW
                     ' Names follow all sound data, and paths follow all names. Neither carries a
                     ' terminator, so the lengths in columns 16 and 18 must equal the Shift_JIS
                     ' byte counts copied further down.
-                    .SubItems(15).Text = CStr(uintSIZ)
-                    uintSIZ += Val(.SubItems(16).Text)
+                    .SubItems(enm項目.ファイル名位置).Text = CStr(uintSIZ)
+                    uintSIZ += Val(.SubItems(enm項目.ファイル名長さ).Text)
 
 
                 End With
@@ -475,9 +475,9 @@ Public Class frmWW
                 With lstTTL.Items(intLOP)
                     ' The path offset is recorded even when paths are not saved. In that case the
                     ' size does not grow and the record's path length stays zero.
-                    .SubItems(17).Text = CStr(uintSIZ)
+                    .SubItems(enm項目.パス位置).Text = CStr(uintSIZ)
                     If chkパス.Checked Then
-                        uintSIZ += Val(.SubItems(18).Text)
+                        uintSIZ += Val(.SubItems(enm項目.パス長さ).Text)
                     End If
                 End With
             Next
@@ -529,22 +529,22 @@ Public Class frmWW
             With lstTTL.Items(intLOP)
 
                 ' Priority fits in a byte because its bar ranges from 0 to 255.
-                bytWVE(intHED + (intLOP * intSIZ) + 0) = Val(.SubItems(12).Text) '優先度
+                bytWVE(intHED + (intLOP * intSIZ) + 0) = Val(.SubItems(enm項目.優先度).Text) '優先度
 
-                bytWRK = BitConverter.GetBytes(CType(.SubItems(19).Text, UInteger))
+                bytWRK = BitConverter.GetBytes(CType(.SubItems(enm項目.WAVE新位置).Text, UInteger))
                 bytWVE(intHED + (intLOP * intSIZ) + 2) = bytWRK(0)
                 bytWVE(intHED + (intLOP * intSIZ) + 3) = bytWRK(1)
                 bytWVE(intHED + (intLOP * intSIZ) + 4) = bytWRK(2)
                 bytWVE(intHED + (intLOP * intSIZ) + 5) = bytWRK(3)
 
-                bytWRK = BitConverter.GetBytes(CType(.SubItems(14).Text, UInteger))
+                bytWRK = BitConverter.GetBytes(CType(.SubItems(enm項目.WAVEサイズ).Text, UInteger))
                 bytWVE(intHED + (intLOP * intSIZ) + 6) = bytWRK(0)
                 bytWVE(intHED + (intLOP * intSIZ) + 7) = bytWRK(1)
                 bytWVE(intHED + (intLOP * intSIZ) + 8) = bytWRK(2)
                 bytWVE(intHED + (intLOP * intSIZ) + 9) = bytWRK(3)
 
                 'サンプリングレートを設定する
-                bytWRK = BitConverter.GetBytes(CType(.SubItems(11).Text, UInteger))
+                bytWRK = BitConverter.GetBytes(CType(.SubItems(enm項目.周波数).Text, UInteger))
 
                 bytWVE(intHED + (intLOP * intSIZ) + &HA) = bytWRK(0)
                 bytWVE(intHED + (intLOP * intSIZ) + &HB) = bytWRK(1)
@@ -552,14 +552,14 @@ Public Class frmWW
                 bytWVE(intHED + (intLOP * intSIZ) + &HD) = bytWRK(3)
 
                 If chkWLKF0200.Checked Then
-                    bytWRK = BitConverter.GetBytes(CType(.SubItems(9).Text, Int32))
+                    bytWRK = BitConverter.GetBytes(CType(.SubItems(enm項目.音量).Text, Int32))
 
                     bytWVE(intHED + (intLOP * intSIZ) + &HE) = bytWRK(0)
                     bytWVE(intHED + (intLOP * intSIZ) + &HF) = bytWRK(1)
                     bytWVE(intHED + (intLOP * intSIZ) + &H10) = bytWRK(2)
                     bytWVE(intHED + (intLOP * intSIZ) + &H11) = bytWRK(3)
 
-                    bytWRK = BitConverter.GetBytes(CType(.SubItems(10).Text, Int32))
+                    bytWRK = BitConverter.GetBytes(CType(.SubItems(enm項目.パン).Text, Int32))
 
                     bytWVE(intHED + (intLOP * intSIZ) + &H12) = bytWRK(0)
                     bytWVE(intHED + (intLOP * intSIZ) + &H13) = bytWRK(1)
@@ -569,17 +569,17 @@ Public Class frmWW
                 End If
 
                 If chkWLKF0200.Checked And chkファイル名.Checked Then
-                    bytWRK = BitConverter.GetBytes(CType(.SubItems(15).Text, UInteger))
+                    bytWRK = BitConverter.GetBytes(CType(.SubItems(enm項目.ファイル名位置).Text, UInteger))
                     bytWVE(intHED + (intLOP * intSIZ) + &H16) = bytWRK(0)
                     bytWVE(intHED + (intLOP * intSIZ) + &H17) = bytWRK(1)
                     bytWVE(intHED + (intLOP * intSIZ) + &H18) = bytWRK(2)
                     bytWVE(intHED + (intLOP * intSIZ) + &H19) = bytWRK(3)
 
-                    bytWRK = BitConverter.GetBytes(CType(.SubItems(16).Text, UInt16))
+                    bytWRK = BitConverter.GetBytes(CType(.SubItems(enm項目.ファイル名長さ).Text, UInt16))
                     bytWVE(intHED + (intLOP * intSIZ) + &H1A) = bytWRK(0)
                     bytWVE(intHED + (intLOP * intSIZ) + &H1B) = bytWRK(1)
 
-                    bytWRK = BitConverter.GetBytes(CType(.SubItems(17).Text, UInteger))
+                    bytWRK = BitConverter.GetBytes(CType(.SubItems(enm項目.パス位置).Text, UInteger))
                     bytWVE(intHED + (intLOP * intSIZ) + &H1C) = bytWRK(0)
                     bytWVE(intHED + (intLOP * intSIZ) + &H1D) = bytWRK(1)
                     bytWVE(intHED + (intLOP * intSIZ) + &H1E) = bytWRK(2)
@@ -587,7 +587,7 @@ Public Class frmWW
 
                     If chkパス.Checked Then
 
-                        bytWRK = BitConverter.GetBytes(CType(.SubItems(18).Text, UInt16))
+                        bytWRK = BitConverter.GetBytes(CType(.SubItems(enm項目.パス長さ).Text, UInt16))
                         bytWVE(intHED + (intLOP * intSIZ) + &H20) = bytWRK(0)
                         bytWVE(intHED + (intLOP * intSIZ) + &H21) = bytWRK(1)
 
@@ -608,11 +608,11 @@ Public Class frmWW
                 ' Rows from the loaded bank copy from their original offset in bytOLD. Other rows
                 ' are reread from disk and copied from byte 44, matching the header offsets that
                 ' リスト追加 read.
-                If CType(.SubItems(20).Text, Boolean) = True Then
-                    Buffer.BlockCopy(bytOLD, CType(Val(.SubItems(13).Text), Integer), bytWVE, CType(Val(.SubItems(19).Text), Integer), CType(Val(.SubItems(14).Text), Integer))
+                If CType(.SubItems(enm項目.WLK).Text, Boolean) = True Then
+                    Buffer.BlockCopy(bytOLD, CType(Val(.SubItems(enm項目.WAVE位置).Text), Integer), bytWVE, CType(Val(.SubItems(enm項目.WAVE新位置).Text), Integer), CType(Val(.SubItems(enm項目.WAVEサイズ).Text), Integer))
                 Else
-                    バイナリ読込(.SubItems(4).Text, bytOUT)
-                    Buffer.BlockCopy(bytOUT, 44, bytWVE, CType(Val(.SubItems(19).Text), Integer), CType(Val(.SubItems(14).Text), Integer))
+                    バイナリ読込(.SubItems(enm項目.パス).Text, bytOUT)
+                    Buffer.BlockCopy(bytOUT, 44, bytWVE, CType(Val(.SubItems(enm項目.WAVE新位置).Text), Integer), CType(Val(.SubItems(enm項目.WAVEサイズ).Text), Integer))
                 End If
 
             End With
@@ -626,8 +626,8 @@ Public Class frmWW
             For intLOP As Integer = 0 To lstTTL.Items.Count - 1
 
                 With lstTTL.Items(intLOP)
-                    bytWRK = CHAR_BYTE(.SubItems(3).Text, "Shift_JIS")
-                    Buffer.BlockCopy(bytWRK, 0, bytWVE, CType(Val(.SubItems(15).Text), Integer), CType(Val(.SubItems(16).Text), Integer))
+                    bytWRK = CHAR_BYTE(.SubItems(enm項目.ファイル名).Text, "Shift_JIS")
+                    Buffer.BlockCopy(bytWRK, 0, bytWVE, CType(Val(.SubItems(enm項目.ファイル名位置).Text), Integer), CType(Val(.SubItems(enm項目.ファイル名長さ).Text), Integer))
                 End With
 
             Next
@@ -638,8 +638,8 @@ Public Class frmWW
             For intLOP As Integer = 0 To lstTTL.Items.Count - 1
 
                 With lstTTL.Items(intLOP)
-                    bytWRK = CHAR_BYTE(.SubItems(4).Text, "Shift_JIS")
-                    Buffer.BlockCopy(bytWRK, 0, bytWVE, CType(Val(.SubItems(17).Text), Integer), CType(Val(.SubItems(18).Text), Integer))
+                    bytWRK = CHAR_BYTE(.SubItems(enm項目.パス).Text, "Shift_JIS")
+                    Buffer.BlockCopy(bytWRK, 0, bytWVE, CType(Val(.SubItems(enm項目.パス位置).Text), Integer), CType(Val(.SubItems(enm項目.パス長さ).Text), Integer))
                 End With
 
             Next
@@ -719,29 +719,29 @@ Public Class frmWW
 
             Dim objLST As New ListViewItem
 
-            For intCOL As Integer = 1 To 20 Step 1
+            For intCOL As Integer = 1 To enm項目.WLK Step 1
                 objLST.SubItems.Add("")
             Next
             排他ループ分解(bytOLD(ymdSIZ + 1), objLST)
 
             With objLST
 
-                .SubItems(1).Text = intLOP '番号
+                .SubItems(enm項目.番号).Text = intLOP '番号
 
-                .SubItems(13).Text = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2) 'WAVE位置
-                .SubItems(14).Text = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2 + 4) 'WAVEサイズ
+                .SubItems(enm項目.WAVE位置).Text = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2) 'WAVE位置
+                .SubItems(enm項目.WAVEサイズ).Text = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2 + 4) 'WAVEサイズ
 
-                .SubItems(11).Text = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2 + 8) '周波数
+                .SubItems(enm項目.周波数).Text = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2 + 8) '周波数
 
                 ' This marks the row's data as living in bytOLD, so bytOLD must stay this file's
                 ' contents until a save or extraction.
-                .SubItems(20).Text = "True" 'WAVE新位置
+                .SubItems(enm項目.WLK).Text = "True" 'WLK
 
                 If bolWLK Then
 
-                    .SubItems(12).Text = bytOLD(ymdSIZ) '優先順位
-                    .SubItems(9).Text = BitConverter.ToInt32(bytOLD, ymdSIZ + 2 + 12) '音量
-                    .SubItems(10).Text = BitConverter.ToInt32(bytOLD, ymdSIZ + 2 + 16) 'パン
+                    .SubItems(enm項目.優先度).Text = bytOLD(ymdSIZ) '優先順位
+                    .SubItems(enm項目.音量).Text = BitConverter.ToInt32(bytOLD, ymdSIZ + 2 + 12) '音量
+                    .SubItems(enm項目.パン).Text = BitConverter.ToInt32(bytOLD, ymdSIZ + 2 + 16) 'パン
 
                     If bolNAM Then
 
@@ -752,40 +752,40 @@ Public Class frmWW
                         uintNEW = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2 + 20)
                         Buffer.BlockCopy(bytOLD, uintNEW, bytWRK, 0, usnFIL)
 
-                        .SubItems(3).Text = BYTE_CHAR(bytWRK, "Shift_JIS") 'ファイル名
+                        .SubItems(enm項目.ファイル名).Text = BYTE_CHAR(bytWRK, "Shift_JIS") 'ファイル名
 
-                        .SubItems(16).Text = CStr(usnFIL) ' ファイル名長さ
+                        .SubItems(enm項目.ファイル名長さ).Text = CStr(usnFIL) ' ファイル名長さ
 
                         usnFIL = BitConverter.ToUInt16(bytOLD, ymdSIZ + 2 + 30) ' パス長さ
                         If usnFIL > 0 Then
                             ReDim bytWRK(usnFIL - 1)
                             uintNEW = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2 + 26)
                             Buffer.BlockCopy(bytOLD, uintNEW, bytWRK, 0, usnFIL)
-                            .SubItems(4).Text = BYTE_CHAR(bytWRK, "Shift_JIS")  'パス
+                            .SubItems(enm項目.パス).Text = BYTE_CHAR(bytWRK, "Shift_JIS")  'パス
                             ' The path checkbox follows the first record only.
                             If intLOP = 0 Then
                                 chkパス.Checked = True
                             End If
                         End If
 
-                        .SubItems(18).Text = CStr(usnFIL) ' パス長さ
+                        .SubItems(enm項目.パス長さ).Text = CStr(usnFIL) ' パス長さ
                     Else
                         ' This placeholder's byte count becomes the name length, so a later save
                         ' with names stays consistent.
-                        .SubItems(3).Text = "No Label Data"
+                        .SubItems(enm項目.ファイル名).Text = "No Label Data"
 
-                        .SubItems(16).Text = CStr(LenB(.SubItems(3).Text))
+                        .SubItems(enm項目.ファイル名長さ).Text = CStr(LenB(.SubItems(enm項目.ファイル名).Text))
 
-                        .SubItems(18).Text = "0" ' パス長さ
+                        .SubItems(enm項目.パス長さ).Text = "0" ' パス長さ
                     End If
                 Else
                     ' The old format has no priority, volume or pan, so they default to 0.
-                    .SubItems(12).Text = "0" '優先順位
-                    .SubItems(9).Text = "0" '音量
-                    .SubItems(10).Text = "0" 'パン
-                    .SubItems(3).Text = "No Label Data"
-                    .SubItems(16).Text = CStr(LenB(.SubItems(3).Text))
-                    .SubItems(18).Text = "0" ' パス長さ
+                    .SubItems(enm項目.優先度).Text = "0" '優先順位
+                    .SubItems(enm項目.音量).Text = "0" '音量
+                    .SubItems(enm項目.パン).Text = "0" 'パン
+                    .SubItems(enm項目.ファイル名).Text = "No Label Data"
+                    .SubItems(enm項目.ファイル名長さ).Text = CStr(LenB(.SubItems(enm項目.ファイル名).Text))
+                    .SubItems(enm項目.パス長さ).Text = "0" ' パス長さ
                 End If
 
             End With
@@ -816,25 +816,25 @@ Public Class frmWW
             ' case and leaves both columns as they are.
             Select Case bytDAT And 240
                 Case 0, 32, 64, 96
-                    .SubItems(5).Text = 8 ' ビット
+                    .SubItems(enm項目.ビット).Text = 8 ' ビット
                     ' With bit 7 clear, a value of 64 or more means bit 6 is set, so the sound is
                     ' stereo.
                     If bytDAT >= 64 Then ' ステレオ
-                        .SubItems(6).Text = 2 ' チャンネル数
+                        .SubItems(enm項目.チャンネル数).Text = 2 ' チャンネル数
                     Else
-                        .SubItems(6).Text = 1 ' チャンネル数
+                        .SubItems(enm項目.チャンネル数).Text = 1 ' チャンネル数
                     End If
                 Case 128, 160, 192, 224
-                    .SubItems(5).Text = 16 ' ビット
+                    .SubItems(enm項目.ビット).Text = 16 ' ビット
                     If bytDAT >= 192 Then ' ステレオ
-                        .SubItems(6).Text = 2 ' チャンネル数
+                        .SubItems(enm項目.チャンネル数).Text = 2 ' チャンネル数
                     Else
-                        .SubItems(6).Text = 1 ' チャンネル数
+                        .SubItems(enm項目.チャンネル数).Text = 1 ' チャンネル数
                     End If
             End Select
 
-            .SubItems(7).Text = CType(bytDAT And 1, Boolean)
-            .SubItems(8).Text = CType(bytDAT And 32, Boolean)
+            .SubItems(enm項目.排他再生).Text = CType(bytDAT And 1, Boolean)
+            .SubItems(enm項目.ループ再生).Text = CType(bytDAT And 32, Boolean)
 
 
         End With
@@ -849,22 +849,22 @@ Public Class frmWW
             ' play. 8-bit mono sets no bit here, so the target byte must already be zero; the save
             ' passes an element of a freshly allocated buffer. For example, 16-bit stereo, looping
             ' and exclusive gives &HC0 + 32 + 1 = &HE1.
-            If .SubItems(5).Text = "16" Then
-                If .SubItems(6).Text = "2" Then
+            If .SubItems(enm項目.ビット).Text = "16" Then
+                If .SubItems(enm項目.チャンネル数).Text = "2" Then
                     bytDAT = &HC0
                 Else
                     bytDAT = &H80
                 End If
             Else
-                If .SubItems(6).Text = "2" Then
+                If .SubItems(enm項目.チャンネル数).Text = "2" Then
                     bytDAT = &H40
                 End If
             End If
 
-            If CType(.SubItems(7).Text, Boolean) Then
+            If CType(.SubItems(enm項目.排他再生).Text, Boolean) Then
                 bytDAT += 1
             End If
-            If CType(.SubItems(8).Text, Boolean) Then
+            If CType(.SubItems(enm項目.ループ再生).Text, Boolean) Then
                 bytDAT += 32
             End If
 
