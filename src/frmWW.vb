@@ -23,7 +23,7 @@ Public Class frmWW
         Next
 
         If bolCHK Then
-            MessageBox.Show("一覧が選択されていません。", "WAV2WLK2", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            MessageBox.Show("一覧が選択されていません。", strNAME, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
 
         Return -1
@@ -157,9 +157,9 @@ Public Class frmWW
             ' パスの大きさ
             .SubItems(enm項目.パス長さ).Text = LenB(.SubItems(enm項目.パス).Text)
             ' ビット
-            .SubItems(enm項目.ビット).Text = bytWRK(34)
+            .SubItems(enm項目.ビット).Text = bytWRK(enmWAV.BIT_POS)
             ' チャンネル数
-            .SubItems(enm項目.チャンネル数).Text = bytWRK(22)
+            .SubItems(enm項目.チャンネル数).Text = bytWRK(enmWAV.CNL_POS)
 
             ' 排他再生
             .SubItems(enm項目.排他再生).Text = "False"
@@ -170,14 +170,14 @@ Public Class frmWW
             ' パン
             .SubItems(enm項目.パン).Text = "0"
             ' 周波数 or サンプリングレート
-            .SubItems(enm項目.周波数).Text = BitConverter.ToUInt32(bytWRK, 24)
+            .SubItems(enm項目.周波数).Text = BitConverter.ToUInt32(bytWRK, enmWAV.SMP_POS)
             ' 優先順位
             .SubItems(enm項目.優先度).Text = "0"
 
             ' WAVE位置
             .SubItems(enm項目.WAVE位置).Text = "0"
             ' WAVEサイズ
-            .SubItems(enm項目.WAVEサイズ).Text = BitConverter.ToUInt32(bytWRK, 40)
+            .SubItems(enm項目.WAVEサイズ).Text = BitConverter.ToUInt32(bytWRK, enmWAV.LEN_POS)
             ' WLK
             .SubItems(enm項目.WLK).Text = "False"
 
@@ -288,7 +288,7 @@ Public Class frmWW
         ' bolOLD is true only after a bank was read successfully, and extraction copies from
         ' bytOLD, so a loaded bank is required.
         If bolOLD = False Then
-            MessageBox.Show("WLKファイルを読み込んでいません。", "WAV2WLK2", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("WLKファイルを読み込んでいません。", strNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 
@@ -346,7 +346,7 @@ Public Class frmWW
 
                     bytDAT(20) = 1
 
-                    bytDAT(22) = CType(.SubItems(enm項目.チャンネル数).Text, Byte)
+                    bytDAT(enmWAV.CNL_POS) = CType(.SubItems(enm項目.チャンネル数).Text, Byte)
 
                     uintBIT = CType(Val(.SubItems(enm項目.周波数).Text), UInteger)
 
@@ -373,7 +373,7 @@ Public Class frmWW
 
                     bytDAT(32) = CType(intBIT, Byte)
 
-                    bytDAT(34) = CType(Val(.SubItems(enm項目.ビット).Text), Byte)
+                    bytDAT(enmWAV.BIT_POS) = CType(Val(.SubItems(enm項目.ビット).Text), Byte)
 
                     '音声部分
                     bytDAT(36) = Asc("d")
@@ -390,7 +390,7 @@ Public Class frmWW
                     ' スタート位置
                     ' WAVEサイズ
 
-                    Buffer.BlockCopy(bytOLD, CType(Val(.SubItems(enm項目.WAVE位置).Text), Integer), bytDAT, 44, CType(Val(.SubItems(enm項目.WAVEサイズ).Text), Integer))
+                    Buffer.BlockCopy(bytOLD, CType(Val(.SubItems(enm項目.WAVE位置).Text), Integer), bytDAT, enmWAV.DAT_POS, CType(Val(.SubItems(enm項目.WAVEサイズ).Text), Integer))
 
                     ' Files are named after the bank plus a four-digit row index, so row 3 of
                     ' se.wlk gives se0003.wav.
@@ -612,7 +612,7 @@ Public Class frmWW
                     Buffer.BlockCopy(bytOLD, CType(Val(.SubItems(enm項目.WAVE位置).Text), Integer), bytWVE, CType(Val(.SubItems(enm項目.WAVE新位置).Text), Integer), CType(Val(.SubItems(enm項目.WAVEサイズ).Text), Integer))
                 Else
                     バイナリ読込(.SubItems(enm項目.パス).Text, bytOUT)
-                    Buffer.BlockCopy(bytOUT, 44, bytWVE, CType(Val(.SubItems(enm項目.WAVE新位置).Text), Integer), CType(Val(.SubItems(enm項目.WAVEサイズ).Text), Integer))
+                    Buffer.BlockCopy(bytOUT, enmWAV.DAT_POS, bytWVE, CType(Val(.SubItems(enm項目.WAVE新位置).Text), Integer), CType(Val(.SubItems(enm項目.WAVEサイズ).Text), Integer))
                 End If
 
             End With
