@@ -680,7 +680,7 @@ Public Class frmWW
         ' old format.
         Buffer.BlockCopy(bytOLD, 0, bytWRK, 0, 8)
 
-        Dim ymdSIZ As Integer
+        Dim intREC As Integer
 
         Dim bolWLK As Boolean
         Dim usnALL As UShort
@@ -708,12 +708,12 @@ Public Class frmWW
             If bolNAM Then
                 ' These record sizes match the save: 0x22 with names, 0x16 in WLKF0200, and 0xE
                 ' after a 2-byte header in the old format.
-                ymdSIZ = intLOP * &H22 + 12
+                intREC = intLOP * &H22 + 12
             Else
                 If bolWLK Then
-                    ymdSIZ = intLOP * &H16 + 12
+                    intREC = intLOP * &H16 + 12
                 Else
-                    ymdSIZ = intLOP * &HE + 2
+                    intREC = intLOP * &HE + 2
                 End If
             End If
 
@@ -722,16 +722,16 @@ Public Class frmWW
             For intCOL As Integer = 1 To enm項目.WLK Step 1
                 objLST.SubItems.Add("")
             Next
-            排他ループ分解(bytOLD(ymdSIZ + 1), objLST)
+            排他ループ分解(bytOLD(intREC + 1), objLST)
 
             With objLST
 
                 .SubItems(enm項目.番号).Text = intLOP '番号
 
-                .SubItems(enm項目.WAVE位置).Text = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2) 'WAVE位置
-                .SubItems(enm項目.WAVEサイズ).Text = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2 + 4) 'WAVEサイズ
+                .SubItems(enm項目.WAVE位置).Text = BitConverter.ToUInt32(bytOLD, intREC + 2) 'WAVE位置
+                .SubItems(enm項目.WAVEサイズ).Text = BitConverter.ToUInt32(bytOLD, intREC + 2 + 4) 'WAVEサイズ
 
-                .SubItems(enm項目.周波数).Text = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2 + 8) '周波数
+                .SubItems(enm項目.周波数).Text = BitConverter.ToUInt32(bytOLD, intREC + 2 + 8) '周波数
 
                 ' This marks the row's data as living in bytOLD, so bytOLD must stay this file's
                 ' contents until a save or extraction.
@@ -739,28 +739,28 @@ Public Class frmWW
 
                 If bolWLK Then
 
-                    .SubItems(enm項目.優先度).Text = bytOLD(ymdSIZ) '優先順位
-                    .SubItems(enm項目.音量).Text = BitConverter.ToInt32(bytOLD, ymdSIZ + 2 + 12) '音量
-                    .SubItems(enm項目.パン).Text = BitConverter.ToInt32(bytOLD, ymdSIZ + 2 + 16) 'パン
+                    .SubItems(enm項目.優先度).Text = bytOLD(intREC) '優先順位
+                    .SubItems(enm項目.音量).Text = BitConverter.ToInt32(bytOLD, intREC + 2 + 12) '音量
+                    .SubItems(enm項目.パン).Text = BitConverter.ToInt32(bytOLD, intREC + 2 + 16) 'パン
 
                     If bolNAM Then
 
                         Dim usnFIL As UShort
-                        usnFIL = BitConverter.ToUInt16(bytOLD, ymdSIZ + 2 + 24)
+                        usnFIL = BitConverter.ToUInt16(bytOLD, intREC + 2 + 24)
                         ReDim bytWRK(usnFIL - 1)
-                        Dim uintNEW As Integer
-                        uintNEW = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2 + 20)
-                        Buffer.BlockCopy(bytOLD, uintNEW, bytWRK, 0, usnFIL)
+                        Dim intPOS As Integer
+                        intPOS = BitConverter.ToUInt32(bytOLD, intREC + 2 + 20)
+                        Buffer.BlockCopy(bytOLD, intPOS, bytWRK, 0, usnFIL)
 
                         .SubItems(enm項目.ファイル名).Text = BYTE_CHAR(bytWRK, "Shift_JIS") 'ファイル名
 
                         .SubItems(enm項目.ファイル名長さ).Text = CStr(usnFIL) ' ファイル名長さ
 
-                        usnFIL = BitConverter.ToUInt16(bytOLD, ymdSIZ + 2 + 30) ' パス長さ
+                        usnFIL = BitConverter.ToUInt16(bytOLD, intREC + 2 + 30) ' パス長さ
                         If usnFIL > 0 Then
                             ReDim bytWRK(usnFIL - 1)
-                            uintNEW = BitConverter.ToUInt32(bytOLD, ymdSIZ + 2 + 26)
-                            Buffer.BlockCopy(bytOLD, uintNEW, bytWRK, 0, usnFIL)
+                            intPOS = BitConverter.ToUInt32(bytOLD, intREC + 2 + 26)
+                            Buffer.BlockCopy(bytOLD, intPOS, bytWRK, 0, usnFIL)
                             .SubItems(enm項目.パス).Text = BYTE_CHAR(bytWRK, "Shift_JIS")  'パス
                             ' The path checkbox follows the first record only.
                             If intLOP = 0 Then

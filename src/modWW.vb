@@ -182,7 +182,7 @@ Public Function FILE_DLG(ByVal wform As System.Windows.Forms.Form, _
 
 End Function
 Public Function DIR_DLG(ByVal wform As System.Windows.Forms.Form, _
-                                                             ByRef bytBUF As String) As Boolean
+                                                             ByRef strBUF As String) As Boolean
 
      Dim bolOK As Boolean
      Dim dlgカレント As New Windows.Forms.FolderBrowserDialog
@@ -207,7 +207,7 @@ Public Function DIR_DLG(ByVal wform As System.Windows.Forms.Form, _
 
      dlgカレント.Dispose()
 
-     If bolOK Then bytBUF = strフォルダ
+     If bolOK Then strBUF = strフォルダ
 
      Return bolOK
 
