@@ -144,7 +144,6 @@ Public Function FILE_DLG(ByVal wform As System.Windows.Forms.Form, _
      Dim objカレント As Windows.Forms.FileDialog
 
      Dim strDIR As String = ""
-     Dim strNAM As String = ""
 
      ' Static, so the last chosen folder is remembered between calls. DIR_DLG keeps its own
      ' separate copy.
@@ -186,8 +185,6 @@ Public Function DIR_DLG(ByVal wform As System.Windows.Forms.Form, _
 
      Dim bolOK As Boolean
      Dim dlgカレント As New Windows.Forms.FolderBrowserDialog
-     Dim strDIR As String = ""
-     Dim strNAM As String = ""
 
      Static strフォルダ As String = ""
 
