@@ -201,7 +201,7 @@ Public Class frmWW
     Private Sub リストソート(ByVal intSEL As Integer, ByVal srtSRT As SortOrder)
 
         ' Column 0 is the key slot and cannot be a sort column, and a single row needs no sorting.
-        If intSEL = 0 Or lstTTL.Items.Count - 1 = 0 Then Exit Sub
+        If intSEL = enm項目.ソート Or lstTTL.Items.Count - 1 = 0 Then Exit Sub
 
         Dim strWRK As String()()
         Dim cpmSRT As ItemComparer
@@ -223,7 +223,7 @@ Public Class frmWW
             ' Column 0 is the hidden zero-width column. It receives the sort key so the comparer
             ' orders rows by column intSEL. Column 0 of the list items themselves is not
             ' rewritten.
-            strWRK(intROW)(0) = strWRK(intROW)(intSEL)
+            strWRK(intROW)(enm項目.ソート) = strWRK(intROW)(intSEL)
 
         Next
 
